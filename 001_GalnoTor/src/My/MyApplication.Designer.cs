@@ -1,0 +1,18 @@
+#pragma warning disable 1591
+
+namespace GalnoTor.My {
+    
+    
+    /// <summary>
+    /// MyApplication
+    /// </summary>
+    [global::System.CodeDom.Compiler.GeneratedCodeAttribute("MyTemplate", "8.0.0.0")]
+    [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Never)]
+    internal class MyApplication : global::Microsoft.VisualBasic.ApplicationServices.ConsoleApplicationBase {
+        
+        public MyApplication() {
+        }
+    }
+}
+
+#pragma warning restore 1591
