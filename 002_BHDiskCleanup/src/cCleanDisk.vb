@@ -230,7 +230,7 @@ Public Class cCleanDisk
                 ' Subdirectories are walked only after all files in this folder. A folder that
                 ' fails CanReadFrom is skipped with its whole subtree and no error is recorded.
                 subDirs = directory.GetDirectories
-                For Each dir In subDirs
+                For Each dir As DirectoryInfo In subDirs
                     processFiles(dir.FullName)
                 Next
 

@@ -127,6 +127,11 @@ Public Class frmMain
     End Sub
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Mono raises Load again when ShowInTaskbar below recreates the window handle; the form
+        ' loads once, as on Windows.
+        Static bLoaded As Boolean = False
+        If bLoaded Then Exit Sub
+        bLoaded = True
         Try
             ' End stops the process at once without running form closing events.
             If oReg.MajorFailure = True Then End
@@ -353,6 +358,27 @@ Public Class frmMain
                 End If
             End If
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Starts a clean run of the given drives on the thread t. Timer_Progress follows the run and
+    ''' Timer_TrayIcon blinks the tray icon until Timer_Ballon_Wait_Tick ends it.
+    ''' </summary>
+    Private Sub cleanUpDisk(ByVal sDrives() As String)
+        oCleanDisk = New cCleanDisk(sDrives, True, CheckBox_Check_For_Duplicated_Files.Checked, oSettings.getValue("Duplicated_File_Types"))
+        iDiskCount = 0
+        bSorted = False
+
+        Me.ToolStripMenuItem_Duplicate_Files_Wizard.Enabled = False
+        Me.ToolStripMenuItem_Settings.Enabled = False
+        Me.LogsToolStripMenuItem.Enabled = False
+        ToolStripMenuItem_Start_Stop.Image = ImageList1.Images.Item(1)
+
+        t = New Thread(AddressOf oCleanDisk.cleanUpDisk)
+        t.IsBackground = True
+        t.Start()
+        Timer_Progress.Enabled = True
+        Timer_TrayIcon.Enabled = True
     End Sub
 
     Private Sub ToolStripMenuItem_Duplicate_Files_Wizard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem_Duplicate_Files_Wizard.Click
