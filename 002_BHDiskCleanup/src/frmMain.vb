@@ -288,6 +288,9 @@ Public Class frmMain
 
                 End If
             Else
+                ' As in Exit, the tray icon goes first: under Mono a tray icon still shown keeps
+                ' the closing program from ending.
+                NotifyIcon_AppRunning.Visible = False
                 Me.Close()
             End If
 

@@ -19,14 +19,13 @@ Friend NotInheritable Class FormRunner
     Private oInvoker As Control
 
     ''' <summary>
-    ''' A fresh data folder holding the shipped data file (and a trial that started on the given
-    ''' day), the login Run key that Windows always has, and an empty cleanmgr log.
+    ''' A fresh data folder holding the shipped data file, the login Run key that Windows always
+    ''' has, and an empty cleanmgr log.
     ''' </summary>
-    Public Shared Sub Reset(Optional ByVal trialStart As Date = Nothing)
+    Public Shared Sub Reset()
         If Directory.Exists(DataPath) Then Directory.Delete(DataPath, True)
         Directory.CreateDirectory(DataPath)
         File.Copy(Path.Combine(Path.GetDirectoryName(GetType(FormRunner).Assembly.Location), "bhdc.bh"), Path.Combine(DataPath, "bhdc.bh"))
-        If trialStart <> Nothing Then File.WriteAllText(Path.Combine(DataPath, "trial.dat"), trialStart.ToString("yyyy-MM-dd"))
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run").Close()
 
         Dim sFolder As String = Path.GetDirectoryName(CleanMgrLog)

@@ -33,12 +33,30 @@ Public Class StartTests
 
     <Fact>
     Public Sub AnExpiredTrialClosesTheFormAtLoad()
-        FormRunner.Reset(Today.AddDays(-30))
-        Using oRunner As New FormRunner()
-            oRunner.AnswerMessage("Inititialize Settings")
-            Assert.True(oRunner.Ended())
-            Assert.True(oRunner.Form.IsDisposed)
+        ' The program itself, in a process of its own with a home whose trial began 30 days ago.
+        Dim sHome As String = Path.Combine(Path.GetTempPath(), "bhdc-expired-" & Guid.NewGuid().ToString("N"))
+        Dim oInfo As New ProcessStartInfo("mono", "BHDiskCleanup.exe")
+        oInfo.UseShellExecute = False
+        oInfo.WorkingDirectory = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
+        oInfo.EnvironmentVariables("HOME") = sHome
+        oInfo.EnvironmentVariables.Remove("XDG_DATA_HOME")
+        Dim oAssembly As Reflection.Assembly = GetType(frmMain).Assembly
+        Dim sData As String = Path.Combine(sHome, ".local", "share",
+            oAssembly.GetCustomAttributes(GetType(Reflection.AssemblyCompanyAttribute), False)(0).Company,
+            oAssembly.GetCustomAttributes(GetType(Reflection.AssemblyProductAttribute), False)(0).Product,
+            oAssembly.GetCustomAttributes(GetType(Reflection.AssemblyInformationalVersionAttribute), False)(0).InformationalVersion)
+        Directory.CreateDirectory(sData)
+        File.Copy(Path.Combine(oInfo.WorkingDirectory, "bhdc.bh"), Path.Combine(sData, "bhdc.bh"))
+        File.WriteAllText(Path.Combine(sData, "trial.dat"), Today.AddDays(-30).ToString("yyyy-MM-dd"))
+        Dim oSettings As New clSettings(Path.Combine(sData, "settings.xml"))
+        For Each sKey As String In {"Auto_Run_Every_Hour", "Check_For_Duplicated_Files", "Auto_Run_On_Login"}
+            oSettings.setValue(sKey, "False")
+        Next
+        Using oProgram As Process = Process.Start(oInfo)
+            Assert.True(oProgram.WaitForExit(30000))
+            Assert.Equal(0, oProgram.ExitCode)
         End Using
+        Directory.Delete(sHome, True)
     End Sub
 
 End Class
