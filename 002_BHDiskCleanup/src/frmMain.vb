@@ -405,7 +405,7 @@ Public Class frmMain
             Me.Activate()
             My.Application.DoEvents()
 
-            SortCollection(colDups, "FileName")
+            SortCollection(colDups, "FileName", , "FilePath")
 
             bSorted = True
 
@@ -646,7 +646,7 @@ Public Class frmMain
                 Me.Activate()
                 My.Application.DoEvents()
 
-                SortCollection(colDups, "FileName")
+                SortCollection(colDups, "FileName", , "FilePath")
 
                 bSorted = True
 

@@ -8,13 +8,8 @@ Public Class CleanRunTests
     ''' the given number of old rows in the "Logs" set.
     ''' </summary>
     Private Shared Function StartWith(ByVal checkForDuplicates As Boolean, ByVal oldLogs As Integer) As FormRunner
-        FormRunner.Reset()
-        Dim oSettings As New clSettings(Path.Combine(FormRunner.DataPath, "settings.xml"))
-        oSettings.setValue("Selected_Drives", "*/*")
-        oSettings.setValue("Duplicated_File_Types", ".jpg")
-        oSettings.setValue("Auto_Run_Every_Hour", "False")
-        oSettings.setValue("Check_For_Duplicated_Files", checkForDuplicates.ToString)
-        oSettings.setValue("Auto_Run_On_Login", "True")
+        FormRunner.Reset(True)
+        Call New clSettings(Path.Combine(FormRunner.DataPath, "settings.xml")).setValue("Check_For_Duplicated_Files", checkForDuplicates.ToString)
         Dim oData As New cldata
         Assert.True(oData.Open(FormRunner.DataPath, "bhdc.bh"))
         Dim oLogs As clDataSet = oData.CreateDataSet("Logs", {"LogName", "TimeStamp", "Result"})

@@ -19,13 +19,23 @@ Friend NotInheritable Class FormRunner
     Private oInvoker As Control
 
     ''' <summary>
-    ''' A fresh data folder holding the shipped data file, the login Run key that Windows always
-    ''' has, and an empty cleanmgr log.
+    ''' A fresh data folder holding the shipped data file (and, for a program started before, the
+    ''' settings with "/" checked and the duplicate scan off), the login Run key that Windows always
+    ''' has, and an empty cleanmgr log. The current folder is the program's, as its start needs.
     ''' </summary>
-    Public Shared Sub Reset()
+    Public Shared Sub Reset(Optional ByVal startedBefore As Boolean = False)
+        Environment.CurrentDirectory = Path.GetDirectoryName(GetType(FormRunner).Assembly.Location)
         If Directory.Exists(DataPath) Then Directory.Delete(DataPath, True)
         Directory.CreateDirectory(DataPath)
-        File.Copy(Path.Combine(Path.GetDirectoryName(GetType(FormRunner).Assembly.Location), "bhdc.bh"), Path.Combine(DataPath, "bhdc.bh"))
+        File.Copy("bhdc.bh", Path.Combine(DataPath, "bhdc.bh"))
+        If startedBefore Then
+            Dim oSettings As New DataStorageModule.clSettings(Path.Combine(DataPath, "settings.xml"))
+            oSettings.setValue("Selected_Drives", "*/*")
+            oSettings.setValue("Duplicated_File_Types", ".jpg")
+            oSettings.setValue("Auto_Run_Every_Hour", "False")
+            oSettings.setValue("Check_For_Duplicated_Files", "False")
+            oSettings.setValue("Auto_Run_On_Login", "True")
+        End If
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run").Close()
 
         Dim sFolder As String = Path.GetDirectoryName(CleanMgrLog)
@@ -111,6 +121,12 @@ Friend NotInheritable Class FormRunner
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
         If oThread.IsAlive AndAlso Not Form.IsDisposed Then
+            ' Dialogs that a failed test left open go first, as an open modal one holds Exit back.
+            Invoke(Sub()
+                       For Each oOpen As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot Form).ToList()
+                           oOpen.Close()
+                       Next
+                   End Sub)
             Post(Sub() Form.ToolStripMenuItem_Exit.PerformClick())
             WaitUntil(Function() Form.IsDisposed, "the end of the program")
         End If
