@@ -101,6 +101,8 @@ Public Class frmDups
 
             Dim oproc = New Process()
             Dim oPSI As New ProcessStartInfo(path)
+            ' Mono's shell execute does not hand a document on to xdg-open, so it is started by name there.
+            If Environment.OSVersion.Platform = PlatformID.Unix Then oPSI = New ProcessStartInfo("xdg-open", """" & path & """")
 
             oPSI.UseShellExecute = True
             oPSI.WindowStyle = ProcessWindowStyle.Normal

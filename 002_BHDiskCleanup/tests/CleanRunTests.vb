@@ -48,7 +48,7 @@ Public Class CleanRunTests
     Public Sub StartCleansTheCheckedDriveAndLogsTheResults()
         Using oRunner As FormRunner = StartWith(False, 0)
             RunFromTheMenu(oRunner)
-            Assert.Equal({"/sagerun:6666"}, File.ReadAllLines(FormRunner.CleanMgrLog))
+            Assert.Equal({"/sagerun:6666"}, File.ReadAllLines(FormRunner.ToolLog))
             Dim oRows As List(Of String()) = LogRows()
             Assert.Equal({"Clean Up Results for Drive: /", "Clean Up Results"}, oRows.Select(Function(r) r(0)))
             Assert.StartsWith("             Start Time: ", oRows(0)(1))

@@ -6,13 +6,13 @@ Imports System.Threading
 ''' <summary>
 ''' Starts the program through My.MyApplication on a UI thread of its own, so that a test can work
 ''' frmMain's tray menu from outside and answer the dialogs it opens. The data folder and a
-''' cleanmgr that records its arguments are set up fresh for every test.
+''' cleanmgr and an xdg-open that record their arguments are set up fresh for every test.
 ''' </summary>
 Friend NotInheritable Class FormRunner
     Implements IDisposable
 
     Public Shared ReadOnly DataPath As String = Application.LocalUserAppDataPath
-    Public Shared ReadOnly CleanMgrLog As String = Path.Combine(Path.GetTempPath(), "cleanmgr-test", "cleanmgr.log")
+    Public Shared ReadOnly ToolLog As String = Path.Combine(Path.GetTempPath(), "cleanmgr-test", "tools.log")
 
     Public Form As frmMain
     Private ReadOnly oThread As Thread
@@ -21,7 +21,7 @@ Friend NotInheritable Class FormRunner
     ''' <summary>
     ''' A fresh data folder holding the shipped data file (and, for a program started before, the
     ''' settings with "/" checked and the duplicate scan off), the login Run key that Windows always
-    ''' has, and an empty cleanmgr log. The current folder is the program's, as its start needs.
+    ''' has, and an empty log of the tools' arguments. The current folder is the program's, as its start needs.
     ''' </summary>
     Public Shared Sub Reset(Optional ByVal startedBefore As Boolean = False)
         Environment.CurrentDirectory = Path.GetDirectoryName(GetType(FormRunner).Assembly.Location)
@@ -38,11 +38,13 @@ Friend NotInheritable Class FormRunner
         End If
         Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\Microsoft\Windows\CurrentVersion\Run").Close()
 
-        Dim sFolder As String = Path.GetDirectoryName(CleanMgrLog)
+        Dim sFolder As String = Path.GetDirectoryName(ToolLog)
         Directory.CreateDirectory(sFolder)
-        File.WriteAllText(Path.Combine(sFolder, "cleanmgr"), "#!/bin/sh" & vbLf & "echo ""$@"" >> """ & CleanMgrLog & """" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(sFolder, "cleanmgr") & """").WaitForExit()
-        File.WriteAllText(CleanMgrLog, "")
+        For Each sTool As String In {"cleanmgr", "xdg-open"}
+            File.WriteAllText(Path.Combine(sFolder, sTool), "#!/bin/sh" & vbLf & "echo ""$@"" >> """ & ToolLog & """" & vbLf)
+            Process.Start("chmod", "+x """ & Path.Combine(sFolder, sTool) & """").WaitForExit()
+        Next
+        File.WriteAllText(ToolLog, "")
         If Not Environment.GetEnvironmentVariable("PATH").StartsWith(sFolder) Then
             Environment.SetEnvironmentVariable("PATH", sFolder & ":" & Environment.GetEnvironmentVariable("PATH"))
         End If

@@ -60,8 +60,8 @@ Public Class SettingsTests
             oRunner.AnswerMessage("Inititialize Settings")
             oRunner.WaitUntil(Function() oRunner.Form.Visible, "the Settings window")
             oRunner.Invoke(Sub() oRunner.Form.Button_Disk_Clean_Options.PerformClick())
-            oRunner.WaitUntil(Function() File.ReadAllLines(FormRunner.CleanMgrLog).Length = 2, "cleanmgr twice")
-            Assert.Equal({"/sageset:6666", "/sageset:6666"}, File.ReadAllLines(FormRunner.CleanMgrLog))
+            oRunner.WaitUntil(Function() File.ReadAllLines(FormRunner.ToolLog).Length = 2, "cleanmgr twice")
+            Assert.Equal({"/sageset:6666", "/sageset:6666"}, File.ReadAllLines(FormRunner.ToolLog))
         End Using
     End Sub
 

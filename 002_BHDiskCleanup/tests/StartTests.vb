@@ -10,7 +10,7 @@ Public Class StartTests
             oRunner.AnswerMessage("Inititialize Settings")
             Dim oForm As frmMain = oRunner.Form
             oRunner.WaitUntil(Function() oForm.Visible AndAlso oForm.ShowInTaskbar AndAlso oForm.Opacity = 1, "the Settings window")
-            Assert.Equal("/sageset:6666", File.ReadAllText(FormRunner.CleanMgrLog).Trim())
+            Assert.Equal("/sageset:6666", File.ReadAllText(FormRunner.ToolLog).Trim())
             Assert.Equal({"/"}, oRunner.Invoke(Function() oForm.CheckedListBox_Drives.Items.Cast(Of String)().ToArray()))
             Assert.Equal({"*.jpg", "*.gif", "*.bmp", "*.txt", "*.pdf", "*.doc", "*.xls"},
                          oRunner.Invoke(Function() oForm.ListBox_DupTypes.Items.Cast(Of String)().ToArray()))
@@ -28,7 +28,7 @@ Public Class StartTests
             Assert.False(oRunner.Invoke(Function() oForm.ShowInTaskbar))
             Assert.Equal(0.0, oRunner.Invoke(Function() oForm.Opacity))
         End Using
-        Assert.Equal("/sageset:6666", File.ReadAllText(FormRunner.CleanMgrLog).Trim())
+        Assert.Equal("/sageset:6666", File.ReadAllText(FormRunner.ToolLog).Trim())
     End Sub
 
     <Fact>

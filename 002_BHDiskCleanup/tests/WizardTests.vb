@@ -71,6 +71,23 @@ Public Class WizardTests
     End Sub
 
     <Fact>
+    Public Sub SummaryBalloonOpensTheWizardAndViewOpensTheSelectedFile()
+        FormRunner.Reset(True)
+        Using oRunner As New FormRunner()
+            HandDuplicates(oRunner, "b.txt", "a.txt")
+            oRunner.Invoke(Sub() oRunner.Form.NotifyIcon_AppRunning.Tag = "Duplicated Files Found: 2 Click Here to View")
+            oRunner.Post(Sub() GetType(frmMain).GetMethod("NotifyIcon_AppRunning_BalloonTipClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(oRunner.Form, {Nothing, EventArgs.Empty}))
+            Dim oDups As frmDups = oRunner.WaitFor(Of frmDups)()
+            Assert.Equal({"a.txt", "b.txt"}, Column(oRunner, oDups, 1))
+            oRunner.Invoke(Sub() oDups.DataGridView_Dups.Rows(1).Selected = True)
+            oRunner.Post(Sub() oDups.ToolStripMenuItem_View.PerformClick())
+            oRunner.WaitUntil(Function() File.ReadAllText(FormRunner.ToolLog) <> "", "xdg-open")
+            Assert.Equal(Path.Combine(sFolder, "b.txt"), File.ReadAllText(FormRunner.ToolLog).Trim())
+            oRunner.Invoke(Sub() oDups.Button_Cancel.PerformClick())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub OkWithNothingMarkedKeepsEveryFile()
         FormRunner.Reset(True)
         Using oRunner As New FormRunner()
