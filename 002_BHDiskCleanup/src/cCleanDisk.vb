@@ -90,6 +90,8 @@ Public Class cCleanDisk
         ' The field itself is the loop variable, so CurrentDriveLetter reports the drive being
         ' processed while the loop runs.
         For Each sCurrentDriveLetter In sDrives
+            ' The single empty entry handed on when no drive is checked names no drive.
+            If sCurrentDriveLetter = "" Then Continue For
             dStartTimeEachDisk = Now
             oDiskInfo = New DriveInfo(sCurrentDriveLetter)
             ' Free space is read before cleanmgr runs, so its effect on this drive falls between
@@ -143,6 +145,7 @@ Public Class cCleanDisk
             ' This blocks until cleanmgr exits, so the free space read afterwards for this drive
             ' includes its work.
             cleanmgr.WaitForExit()
+            cleanmgr.Dispose()
 
         Catch ex As Exception
             ' A failure to start cleanmgr is recorded and processing of the drives continues.
@@ -382,7 +385,7 @@ Public Class cDriveResults
         dRunTime = endTime - startTime
         lBeforeFreeSpace = beforeFreeSpace
         lAfterFreeSpace = afterFreeSpace
-        lCleanedUpSpace = beforeFreeSpace - afterFreeSpace
+        lCleanedUpSpace = afterFreeSpace - beforeFreeSpace
 
     End Sub
 

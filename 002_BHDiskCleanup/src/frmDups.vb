@@ -205,6 +205,10 @@ Public Class frmDups
 
                         Next
 
+                    Else
+                        ' Nothing was recorded, so the helper is not started.
+                        MsgBox("Data File is Not Found!" & vbNewLine & "Please Contact Melravan Consulting.", MsgBoxStyle.Exclamation, My.Application.Info.Title)
+                        Exit Sub
                     End If
 
 

@@ -235,6 +235,7 @@ Public Class frmMain
                         Dim oStartKey As RegistryKey = .OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Run", True)
                         'write keys as needed.
                         oStartKey.SetValue("GALBENO Disk Cleanup", Application.ExecutablePath)
+                        oStartKey.Close()
                     End With
                 End If
 
@@ -477,6 +478,7 @@ Public Class frmMain
                     oStartKey.DeleteValue("GALBENO Disk Cleanup")
                 End If
             End If
+            oStartKey.Close()
 
         End With
 
