@@ -4,7 +4,6 @@ using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.IO;
-using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 
 namespace GalnoTor
@@ -15,18 +14,14 @@ namespace GalnoTor
         private static clDataSet oFileDataSet = null;
         private static cldata oData = new cldata();
 
-        [MethodImpl(MethodImplOptions.NoInlining | MethodImplOptions.NoOptimization)]
         [STAThread]
         public static void Main()
         {
-            string filePath;
-            string fileName;
-            string arguments;
             try
             {
-                filePath = "";
-                fileName = "";
-                arguments = "";
+                string filePath = "";
+                string fileName = "";
+                string arguments = "";
                 // Arguments are joined with no separator, so the real boundaries come only from
                 // the "###" markers that the split below looks for.
                 foreach (string argument in My.MyProject.Application.CommandLineArgs)
@@ -37,10 +32,8 @@ namespace GalnoTor
                 // "%+%" stands for a space inside a value. Example: "/P:C:\My%+%Data###/F:dup.dat"
                 // gives the two parts "/P:C:\My Data" and "/F:dup.dat".
                 string[] args = Strings.Split(arguments.Replace("%+%", " "), "###", -1, CompareMethod.Binary);
-                int index = 0;
-                while (index < args.Length)
+                foreach (string arg in args)
                 {
-                    string arg = args[index];
                     // Unknown parts are ignored. If a switch repeats, the last one wins, and a
                     // missing switch leaves an empty string for Open to receive.
                     if (arg.StartsWith("/P:"))
@@ -51,19 +44,12 @@ namespace GalnoTor
                     {
                         fileName = arg.Replace("/F:", "");
                     }
-                    // The checked block makes an index overflow throw instead of wrapping.
-                    checked { ++index; }
                 }
                 ProcessFiles(filePath, fileName);
-                return;
             }
             catch (Exception ex)
             {
-                ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                Interaction.MsgBox(ex2.Message, MsgBoxStyle.Critical, My.MyProject.Application.Info.Title);
-                ProjectData.ClearProjectError();
-                return;
+                Interaction.MsgBox(ex.Message, MsgBoxStyle.Critical, My.MyProject.Application.Info.Title);
             }
             finally
             {
@@ -72,7 +58,6 @@ namespace GalnoTor
             }
         }
 
-        [MethodImpl(MethodImplOptions.NoInlining | MethodImplOptions.NoOptimization)]
         private static void ProcessFiles(string filePath, string fileName)
         {
             try
@@ -88,38 +73,27 @@ namespace GalnoTor
                             // and the loop below handles every row after it.
                             if (oFileDataSet.FirstRow() && oFileDataSet.RowCount > 0)
                             {
-                                clDataSet oFileDataSet2 = oFileDataSet;
-                                string masterName = "Processed";
                                 byte[] value = null;
                                 // A row whose Processed field is empty is skipped entirely. Only a
                                 // non-empty value that converts to false leads to a delete.
-                                if (Operators.CompareString(Conversions.ToString(oFileDataSet2.getField(masterName, ref value)), "", false) != 0)
+                                if (!string.IsNullOrEmpty(oFileDataSet.getField("Processed", ref value)))
                                 {
-                                    oFileDataSet2 = oFileDataSet;
-                                    masterName = "Processed";
-                                    value = null;
                                     // ToBoolean throws on text it cannot parse. That throw is not
                                     // caught per row, so it ends the whole pass, though Save in
                                     // the outer finally still runs.
-                                    if (!Conversions.ToBoolean(oFileDataSet2.getField(masterName, ref value)))
+                                    if (!Conversions.ToBoolean(oFileDataSet.getField("Processed", ref value)))
                                     {
                                         try
                                         {
-                                            clDataSet data = oFileDataSet;
-                                            string name = "FileName";
-                                            byte[] destValue = null;
                                             // File.Delete does not throw when the file is already
                                             // absent, so such a row is still recorded as deleted
                                             // successfully.
-                                            File.Delete(Conversions.ToString(data.getField(name, ref destValue)));
+                                            File.Delete(oFileDataSet.getField("FileName", ref value));
                                             oFileDataSet.setField("Result", "Deleted Successfully - Time: " + DateAndTime.Now.ToString());
                                         }
                                         catch (Exception ex)
                                         {
-                                            ProjectData.SetProjectError(ex);
-                                            Exception ex2 = ex;
-                                            oFileDataSet.setField("Result", ex2.Message + " - Time: " + DateAndTime.Now.ToString());
-                                            ProjectData.ClearProjectError();
+                                            oFileDataSet.setField("Result", ex.Message + " - Time: " + DateAndTime.Now.ToString());
                                         }
                                         finally
                                         {
@@ -134,30 +108,18 @@ namespace GalnoTor
                                 // must be made to the other.
                                 while (oFileDataSet.NextRow())
                                 {
-                                    oFileDataSet2 = oFileDataSet;
-                                    masterName = "Processed";
-                                    value = null;
-                                    if (Operators.CompareString(Conversions.ToString(oFileDataSet2.getField(masterName, ref value)), "", false) != 0)
+                                    if (!string.IsNullOrEmpty(oFileDataSet.getField("Processed", ref value)))
                                     {
-                                        oFileDataSet2 = oFileDataSet;
-                                        masterName = "Processed";
-                                        value = null;
-                                        if (!Conversions.ToBoolean(oFileDataSet2.getField(masterName, ref value)))
+                                        if (!Conversions.ToBoolean(oFileDataSet.getField("Processed", ref value)))
                                         {
                                             try
                                             {
-                                                clDataSet data2 = oFileDataSet;
-                                                string name = "FileName";
-                                                byte[] destValue = null;
-                                                File.Delete(Conversions.ToString(data2.getField(name, ref destValue)));
+                                                File.Delete(oFileDataSet.getField("FileName", ref value));
                                                 oFileDataSet.setField("Result", "Deleted Successfully - Time: " + DateAndTime.Now.ToString());
                                             }
-                                            catch (Exception ex3)
+                                            catch (Exception ex)
                                             {
-                                                ProjectData.SetProjectError(ex3);
-                                                Exception ex4 = ex3;
-                                                oFileDataSet.setField("Result", ex4.Message + " - Time: " + DateAndTime.Now.ToString());
-                                                ProjectData.ClearProjectError();
+                                                oFileDataSet.setField("Result", ex.Message + " - Time: " + DateAndTime.Now.ToString());
                                             }
                                             finally
                                             {
@@ -174,10 +136,8 @@ namespace GalnoTor
                     // returns quietly above.
                     throw new Exception("Data File is Not Found!" + Environment.NewLine + "Please Contact Melravan Consulting.");
                 }
-                catch (Exception ex5)
+                catch (Exception ex)
                 {
-                    ProjectData.SetProjectError(ex5);
-                    Exception ex6 = ex5;
                     // The data layer's own message is preferred when it reports an error, because
                     // it is usually more specific than the exception text.
                     if (oData.IsError)
@@ -186,9 +146,8 @@ namespace GalnoTor
                     }
                     else
                     {
-                        Interaction.MsgBox(ex6.Message, MsgBoxStyle.Critical, My.MyProject.Application.Info.Title);
+                        Interaction.MsgBox(ex.Message, MsgBoxStyle.Critical, My.MyProject.Application.Info.Title);
                     }
-                    ProjectData.ClearProjectError();
                 }
             }
             finally
