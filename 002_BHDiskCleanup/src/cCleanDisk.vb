@@ -81,9 +81,7 @@ Public Class cCleanDisk
     Public Sub cleanUpDisk()
         Dim dStartTimeTotal As DateTime = Now
         Dim dEndTimeTotal As DateTime = Now
-        Dim sSpaceCleanedUp As Long = 0
         Dim dStartTimeEachDisk As DateTime = Now
-        Dim dEndTimeEachDisk As DateTime = Now
         Dim lBeforeDiskCleanSpace As Long = 0
         Dim bRunClearMngr As Boolean = True
 
@@ -181,43 +179,43 @@ Public Class cCleanDisk
         Dim directory As New DirectoryInfo(path)
         Dim files As FileInfo()
         Dim subDirs As DirectoryInfo()
-        Dim sFileInfo As String
+        Dim sFileKey As String
         Dim oFileInfo As cMyFile
 
         Try
             If CanReadFrom(directory) Then
                 files = directory.GetFiles("*.*")
 
-                For Each strFile As FileInfo In files
+                For Each oFile As FileInfo In files
                     Try
-                        lBytesProcessed += strFile.Length.ToString 'Add file size to the total space of processed files.
+                        lBytesProcessed += oFile.Length 'Add file size to the total space of processed files.
 
                         ' The key is the lower-cased name plus the size. For example, "Report.DOC"
                         ' of 2048 bytes gives "report.doc-2048", so files match by name and size
                         ' only, never by content.
-                        sFileInfo = strFile.Name.ToLower & "-" & strFile.Length.ToString
+                        sFileKey = oFile.Name.ToLower & "-" & oFile.Length.ToString
                         oFileInfo = Nothing
 
                         'Determine if the file is already in the master list of files.
-                        If oMasterFileListCol.Contains(sFileInfo) Then
+                        If oMasterFileListCol.Contains(sFileKey) Then
                             ' Only the first file seen with a key goes into the master list. Later
                             ' files with that key are compared against it and never replace it.
-                            oFileInfo = oMasterFileListCol.Item(sFileInfo)
+                            oFileInfo = oMasterFileListCol.Item(sFileKey)
                         End If
 
                         'Does it exist in the master list?
                         If oFileInfo Is Nothing Then
                             'If NO then add the file to the master list and id it as a duplicate with the file name and file size.
-                            oMasterFileListCol.Add(New cMyFile(strFile.Name, strFile.FullName, strFile.Length, strFile.LastWriteTimeUtc, strFile.Extension), sFileInfo)
+                            oMasterFileListCol.Add(New cMyFile(oFile.Name, oFile.FullName, oFile.Length, oFile.LastWriteTimeUtc, oFile.Extension), sFileKey)
                         Else
                             'If Yes then do a couple more checks to make sure that file should be deleted.
                             'Carry out the following actions for anything other than a zip file.
-                            If (Not (oFileInfo.FilePath.ToLower.Contains(".zip\") Or strFile.FullName.ToLower.Contains(".zip\"))) Then
+                            If (Not (oFileInfo.FilePath.ToLower.Contains(".zip\") Or oFile.FullName.ToLower.Contains(".zip\"))) Then
                                 'Does the file extension exist in our programmed list of extensions to look for duplicates or does the file extension have a value?
-                                If sDupFileExtensionList.Contains(oFileInfo.FileExtension.ToLower) And strFile.Extension.Length > 0 Then
+                                If sDupFileExtensionList.Contains(oFileInfo.FileExtension.ToLower) And oFile.Extension.Length > 0 Then
                                     'Process when the file into the duplicate list if it has an extension or if the file extension exists in our list of extensions that need to be cleaned.
                                     If Not oDupFileListCol.Contains(oFileInfo.FilePath) Then oDupFileListCol.Add(oFileInfo, oFileInfo.FilePath)
-                                    oDupFileListCol.Add(New cMyFile(strFile.Name, strFile.FullName, strFile.Length, strFile.LastWriteTimeUtc, strFile.Extension), strFile.FullName)
+                                    oDupFileListCol.Add(New cMyFile(oFile.Name, oFile.FullName, oFile.Length, oFile.LastWriteTimeUtc, oFile.Extension), oFile.FullName)
                                 End If
 
                             End If
@@ -255,8 +253,8 @@ Public Class cCleanDisk
         Dim dSecurity As DirectorySecurity = dirInfo.GetAccessControl()
         Dim arrAuthoRuleCol As AuthorizationRuleCollection = dSecurity.GetAccessRules(True, True, GetType(SecurityIdentifier))
         Dim curUser As WindowsIdentity = WindowsIdentity.GetCurrent
-        Dim IsAdmin As Boolean = False
-        Dim IsAdminReader As Boolean = False
+        Dim bReadDenied As Boolean = False
+        Dim bReadAllowed As Boolean = False
 
         Dim currentPrincipal As WindowsPrincipal = Thread.CurrentPrincipal
 
@@ -264,16 +262,16 @@ Public Class cCleanDisk
             Dim rule As FileSystemAccessRule = arrAuthoRuleCol.Item(i)
             If curUser.User.Equals(rule.IdentityReference) Or currentPrincipal.IsInRole(rule.IdentityReference) Then
                 If rule.AccessControlType.Equals(System.Security.AccessControl.AccessControlType.Deny) Then
-                    If (rule.FileSystemRights And FileSystemRights.Read) = FileSystemRights.Read Then IsAdmin = True
-                    If (rule.FileSystemRights And FileSystemRights.ReadData) = FileSystemRights.ReadData Then IsAdmin = True
+                    If (rule.FileSystemRights And FileSystemRights.Read) = FileSystemRights.Read Then bReadDenied = True
+                    If (rule.FileSystemRights And FileSystemRights.ReadData) = FileSystemRights.ReadData Then bReadDenied = True
                 ElseIf rule.AccessControlType.Equals(System.Security.AccessControl.AccessControlType.Allow) Then
-                    If (rule.FileSystemRights And FileSystemRights.ReadData) = FileSystemRights.ReadData Then IsAdminReader = True
+                    If (rule.FileSystemRights And FileSystemRights.ReadData) = FileSystemRights.ReadData Then bReadAllowed = True
                 End If
 
             End If
         Next
 
-        If IsAdminReader And Not IsAdmin Then
+        If bReadAllowed And Not bReadDenied Then
             Return True
         Else
             Return False
