@@ -116,7 +116,7 @@ Public Class frmMain
         CheckForUpdatesToolStripMenuItem.Image = ImageList1.Images.Item(6)
         OnLineHelpToolStripMenuItem.Image = ImageList1.Images.Item(8)
         AboutToolStripMenuItem.Image = ImageList1.Images.Item(5)
-        RegisterToolStripMenuItem.Image = (ImageList1.Images.Item(7))
+        RegisterToolStripMenuItem.Image = ImageList1.Images.Item(7)
         ToolStripMenuItem_Exit.Image = ImageList1.Images.Item(3)
         ToolStripMenuItem_Settings.Image = ImageList1.Images.Item(2)
         ToolStripMenuItem_Duplicate_Files_Wizard.Image = ImageList1.Images.Item(4)
@@ -138,7 +138,7 @@ Public Class frmMain
 
             Dim oDataFile As New cldata
             If oDataFile.Open(oReg.DataFilePath, oReg.DataFile) = True Then
-                Dim iTurnOnFlag As Boolean = False
+                Dim bFirstRun As Boolean = False
                 'populate the drives to be monitored.
                 Dim sValue As String = oSettings.getValue("Selected_Drives")
                 ' With no saved selection, every ready fixed or removable drive is listed
@@ -195,7 +195,7 @@ Public Class frmMain
                 Else
                     ' Any missing setting marks a first run. The defaults written are the
                     ' designer's initial checkbox states.
-                    iTurnOnFlag = True
+                    bFirstRun = True
                     'default value.
                     oSettings.setValue("Auto_Run_Every_Hour", CheckBox_Auto_Run_Every_Hour.Checked.ToString)
                 End If
@@ -215,7 +215,7 @@ Public Class frmMain
                 If sValue IsNot Nothing Then
                     CheckBox_Check_For_Duplicated_Files.Checked = sValue
                 Else
-                    iTurnOnFlag = True
+                    bFirstRun = True
                     'default value.
                     oSettings.setValue("Check_For_Duplicated_Files", CheckBox_Check_For_Duplicated_Files.Checked.ToString)
                 End If
@@ -226,7 +226,7 @@ Public Class frmMain
                     'set the checkbox.
                     CheckBox_AutoStartOnLogin.Checked = sValue
                 Else
-                    iTurnOnFlag = True
+                    bFirstRun = True
                     'default value.
                     oSettings.setValue("Auto_Run_On_Login", CheckBox_AutoStartOnLogin.Checked.ToString)
                     'set the startup registry key.
@@ -241,7 +241,7 @@ Public Class frmMain
 
                 ' First run: cleanmgr's options dialog is shown and waited on before the settings
                 ' form becomes visible.
-                If iTurnOnFlag = True Then
+                If bFirstRun = True Then
                     'handle the initialization phase, when the app runs for the first time ever.
                     MsgBox("Thank-you for Installing """ & My.Application.Info.Title & """!" & vbCrLf & _
                            "Before using, please Select your preferences and Apply them." & vbCrLf & _
@@ -467,14 +467,14 @@ Public Class frmMain
                 ' DeleteValue with only a name throws when the value is missing, so presence is
                 ' checked first.
                 Dim sNames As String() = oStartKey.GetValueNames
-                Dim iPresent As Boolean = False
+                Dim bPresent As Boolean = False
                 For Each s As String In sNames
                     If s = "GALBENO Disk Cleanup" Then
-                        iPresent = True
+                        bPresent = True
                         Exit For
                     End If
                 Next
-                If iPresent Then
+                If bPresent Then
                     oStartKey.DeleteValue("GALBENO Disk Cleanup")
                 End If
             End If
@@ -675,13 +675,12 @@ Public Class frmMain
     End Sub
 
     Private Sub Timer_TrayIcon_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_TrayIcon.Tick
-        ' Initialised from 1, i.e. True. Flipping on each 500 ms tick alternates the red and green
-        ' icons.
-        Static i As Boolean = 1
+        ' Flipping on each 500 ms tick alternates the red and green icons.
+        Static bRed As Boolean = True
 
-        i = Not i
+        bRed = Not bRed
 
-        If i Then
+        If bRed Then
             NotifyIcon_AppRunning.Icon = My.Resources.DiskCleanRed
         Else
             NotifyIcon_AppRunning.Icon = My.Resources.DiskCleanGreen
