@@ -130,7 +130,12 @@ Friend NotInheritable Class FormRunner
                        Next
                    End Sub)
             Post(Sub() Form.ToolStripMenuItem_Exit.PerformClick())
-            WaitUntil(Function() Form.IsDisposed, "the end of the program")
+            ' Read from this thread: an Invoke would never return once the program's thread has ended.
+            Dim dEnd As Date = Now.AddSeconds(60)
+            While Not Form.IsDisposed
+                If Now > dEnd Then Throw New TimeoutException("Waited in vain for the end of the program")
+                Thread.Sleep(100)
+            End While
         End If
     End Sub
 
