@@ -39,6 +39,21 @@ Public Class WizardTests
         Return oRunner.Invoke(Function() oDups.DataGridView_Dups.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(index).Value)).ToArray())
     End Function
 
+    ''' <summary>
+    ''' Whether a GalnoTor started on this data folder still runs. Mono names it after its runtime,
+    ''' so it is found by its arguments.
+    ''' </summary>
+    Private Shared Function GalnoTorRuns() As Boolean
+        For Each sProcess As String In Directory.GetDirectories("/proc")
+            Try
+                If File.ReadAllText(Path.Combine(sProcess, "cmdline")).Contains("/P:" & FormRunner.DataPath.Replace(" ", "%+%")) Then Return True
+            Catch ex As Exception
+                ' Not a process, or one that has ended since.
+            End Try
+        Next
+        Return False
+    End Function
+
     <Fact>
     Public Sub MarkedDuplicatesAreDeletedThroughGalnoTor()
         FormRunner.Reset(True)
@@ -95,6 +110,8 @@ Public Class WizardTests
             Dim oDups As frmDups = OpenWizard(oRunner)
             oRunner.Post(Sub() oDups.Button_OK.PerformClick())
             oRunner.WaitUntil(Function() oRunner.Form.ToolStripMenuItem_Settings.Enabled, "the wizard's end")
+            ' OK starts GalnoTor even with nothing marked, and it rewrites the data file as it ends.
+            oRunner.WaitUntil(Function() Not GalnoTorRuns(), "GalnoTor's end")
             Assert.Equal(2, colDups.Count)
             Assert.True(File.Exists(Path.Combine(sFolder, "a.txt")) AndAlso File.Exists(Path.Combine(sFolder, "b.txt")))
             Dim oData As New cldata
