@@ -84,8 +84,15 @@ Friend NotInheritable Class FormRunner
     End Sub
 
     Public Sub WaitUntil(ByVal condition As Func(Of Boolean), ByVal what As String)
+        WaitOnThisThread(Function() Invoke(condition), what)
+    End Sub
+
+    ''' <summary>
+    ''' Tests the condition on the calling thread every 100 ms, for at most 60 seconds.
+    ''' </summary>
+    Private Shared Sub WaitOnThisThread(ByVal condition As Func(Of Boolean), ByVal what As String)
         Dim dEnd As Date = Now.AddSeconds(60)
-        While Not Invoke(condition)
+        While Not condition()
             If Now > dEnd Then Throw New TimeoutException("Waited in vain for " & what)
             Thread.Sleep(100)
         End While
@@ -131,11 +138,7 @@ Friend NotInheritable Class FormRunner
                    End Sub)
             Post(Sub() Form.ToolStripMenuItem_Exit.PerformClick())
             ' Read from this thread: an Invoke would never return once the program's thread has ended.
-            Dim dEnd As Date = Now.AddSeconds(60)
-            While Not Form.IsDisposed
-                If Now > dEnd Then Throw New TimeoutException("Waited in vain for the end of the program")
-                Thread.Sleep(100)
-            End While
+            WaitOnThisThread(Function() Form.IsDisposed, "the end of the program")
         End If
     End Sub
 

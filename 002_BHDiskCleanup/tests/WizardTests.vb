@@ -44,9 +44,10 @@ Public Class WizardTests
     ''' so it is found by its arguments.
     ''' </summary>
     Private Shared Function GalnoTorRuns() As Boolean
+        Dim sArgument As String = "/P:" & FormRunner.DataPath.Replace(" ", "%+%")
         For Each sProcess As String In Directory.GetDirectories("/proc")
             Try
-                If File.ReadAllText(Path.Combine(sProcess, "cmdline")).Contains("/P:" & FormRunner.DataPath.Replace(" ", "%+%")) Then Return True
+                If File.ReadAllText(Path.Combine(sProcess, "cmdline")).Contains(sArgument) Then Return True
             Catch ex As Exception
                 ' Not a process, or one that has ended since.
             End Try
